@@ -112,8 +112,8 @@ Partial Module CodeAlg
         Dim CurentEvent As PropertysSobyt = New PropertysSobyt(Окно10Текст20.MyObj, e, Nothing, "Изменение текста")
 
         ' The match is on exactly 3 characters, e.g. "123" becomes "12".
-        If returnBoolean(UCase(RunProj.GetObjFromUniqName("Окно1.Текст1").Props.Charslength) = UCase(3)) Then
-            RunProj.GetObjFromUniqName("Окно1.Текст1").Props.Text = "12"
+        If returnBoolean(UCase(RunProj.GetObjFromUniqName("Окно1.Текст2").Props.Charslength) = UCase(3)) Then
+            RunProj.GetObjFromUniqName("Окно1.Текст2").Props.Text = "12"
         End If
 
         CurentEvent.Zavershit()

@@ -12,10 +12,9 @@ Partial Module CodeAlg
         If RunProj.isINITIALIZATED Then Exit Sub
         ' PS is created before any property change, and PS.Zavershit is called as the last step.
         Dim PS As New PropertysSobyt(Окно10Текст70.MyObj, e, Nothing, "Изменение текста")
-        ' This checks the length of Окно1.Текст1, not of the sender. UCase turns both sides into
-        ' strings, so 5 is compared as the text "5".
-        If returnBoolean(UCase(RunProj.GetObjFromUniqName("Окно1.Текст1").Props.Charslength) = UCase(5)) Then
-            RunProj.GetObjFromUniqName("Окно1.Текст1").Props.Text = "9999"
+        ' UCase turns both sides into strings, so 5 is compared as the text "5".
+        If returnBoolean(UCase(RunProj.GetObjFromUniqName("Окно1.Текст7").Props.Charslength) = UCase(5)) Then
+            RunProj.GetObjFromUniqName("Окно1.Текст7").Props.Text = "9999"
         End If
         PS.Zavershit()
     End Sub
@@ -24,8 +23,8 @@ Partial Module CodeAlg
         If RunProj.isINITIALIZATED Then Exit Sub
         Dim PS As New PropertysSobyt(Окно10Текст100.MyObj, e, Nothing, "Изменение текста")
         ' A length of 3 replaces the text with "12", which is two characters long.
-        If returnBoolean(UCase(RunProj.GetObjFromUniqName("Окно1.Текст1").Props.Charslength) = UCase(3)) Then
-            RunProj.GetObjFromUniqName("Окно1.Текст1").Props.Text = "12"
+        If returnBoolean(UCase(RunProj.GetObjFromUniqName("Окно1.Текст10").Props.Charslength) = UCase(3)) Then
+            RunProj.GetObjFromUniqName("Окно1.Текст10").Props.Text = "12"
         End If
         PS.Zavershit()
     End Sub
@@ -33,8 +32,8 @@ Partial Module CodeAlg
     Public Sub Окно10Текст110_Textchanged(ByVal sender As Object, ByVal e As EventArgs) Handles Окно10Текст110.TextChanged
         If RunProj.isINITIALIZATED Then Exit Sub
         Dim PS As New PropertysSobyt(Окно10Текст110.MyObj, e, Nothing, "Изменение текста")
-        If returnBoolean(UCase(RunProj.GetObjFromUniqName("Окно1.Текст1").Props.Charslength) = UCase(3)) Then
-            RunProj.GetObjFromUniqName("Окно1.Текст1").Props.Text = "12"
+        If returnBoolean(UCase(RunProj.GetObjFromUniqName("Окно1.Текст11").Props.Charslength) = UCase(3)) Then
+            RunProj.GetObjFromUniqName("Окно1.Текст11").Props.Text = "12"
         End If
         PS.Zavershit()
     End Sub
@@ -42,8 +41,8 @@ Partial Module CodeAlg
     Public Sub Окно10Текст130_Textchanged(ByVal sender As Object, ByVal e As EventArgs) Handles Окно10Текст130.TextChanged
         If RunProj.isINITIALIZATED Then Exit Sub
         Dim PS As New PropertysSobyt(Окно10Текст130.MyObj, e, Nothing, "Изменение текста")
-        If returnBoolean(UCase(RunProj.GetObjFromUniqName("Окно1.Текст1").Props.Charslength) = UCase(5)) Then
-            RunProj.GetObjFromUniqName("Окно1.Текст1").Props.Text = "9999"
+        If returnBoolean(UCase(RunProj.GetObjFromUniqName("Окно1.Текст13").Props.Charslength) = UCase(5)) Then
+            RunProj.GetObjFromUniqName("Окно1.Текст13").Props.Text = "9999"
         End If
         PS.Zavershit()
     End Sub

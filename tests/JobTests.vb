@@ -246,8 +246,9 @@ Public Class JobTests
         P("Текст1").Text = "12345"
         Assert.Equal("9999", P("Текст1").Text)
         P("Текст1").Text = "123"
-        P("Текст2").Text = "1"
-        Assert.Equal("12", P("Текст1").Text)
+        P("Текст2").Text = "123"
+        P("Текст7").Text = "12345"
+        Assert.Equal({"123", "12", "9999"}, {P("Текст1").Text, P("Текст2").Text, P("Текст7").Text})
     End Sub
 
     <Fact>
