@@ -11,7 +11,7 @@ Partial Module CodeAlg
         If RunProj.isINITIALIZATED = True Then Exit Sub
         ' Each handler opens a PropertysSobyt and ends with Zavershit; a new early return placed
         ' after this line would skip that call.
-        Dim CurentEvent As PropertysSobyt = New PropertysSobyt(Окно10смена_тачки0.MyObj, e, Nothing, "Тикнул")
+        Dim CurrentEvent As PropertysSobyt = New PropertysSobyt(Окно10смена_тачки0.MyObj, e, Nothing, "Тикнул")
         RunProj.GetObjFromUniqName("Окно1.Рисунок1").Props.Image = "System\41.png"
         RunProj.GetObjFromUniqName("Окно1.Рисунок1").Props.Image = "System\4.png"
         RunProj.GetObjFromUniqName("Окно1.Надпись1").Props.Text = "0"
@@ -31,11 +31,11 @@ Partial Module CodeAlg
             RunProj.GetObjFromUniqName("Окно1.смена тачки").Props.Intervalcount = 0
         End If
 
-        CurentEvent.Zavershit()
+        CurrentEvent.Zavershit()
     End Sub
     Sub Окно10задний_ход0_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Окно10задний_ход0.Tick
         If RunProj.isINITIALIZATED = True Then Exit Sub
-        Dim CurentEvent As PropertysSobyt = New PropertysSobyt(Окно10задний_ход0.MyObj, e, Nothing, "Тикнул")
+        Dim CurrentEvent As PropertysSobyt = New PropertysSobyt(Окно10задний_ход0.MyObj, e, Nothing, "Тикнул")
 
         RunProj.GetObjFromUniqName("Окно1.Рисунок1").Props.X = ToDouble(RunProj.GetObjFromUniqName("Окно1.Рисунок1").Props.X) + (6)
         ' The readout goes up by 1 per tick while the car moves 6 to the right.
@@ -53,11 +53,11 @@ Partial Module CodeAlg
             RunProj.GetObjFromUniqName("Окно1.Надпись1").Props.Text = 31
         End If
 
-        CurentEvent.Zavershit()
+        CurrentEvent.Zavershit()
     End Sub
     Sub Окно10Кнопка30_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Окно10Кнопка30.Click
         If RunProj.isINITIALIZATED = True Then Exit Sub
-        Dim CurentEvent As PropertysSobyt = New PropertysSobyt(Окно10Кнопка30.MyObj, e, Nothing, "Клик")
+        Dim CurrentEvent As PropertysSobyt = New PropertysSobyt(Окно10Кнопка30.MyObj, e, Nothing, "Клик")
 
 
         ' This timer's count is cleared, but the timer is not stopped here.
@@ -70,18 +70,18 @@ Partial Module CodeAlg
         RunProj.GetObjFromUniqName("Окно1.Анимация движения").Props.Stop()
         RunProj.GetObjFromUniqName("Окно1.Анимация следов").Props.Stop()
         RunProj.GetObjFromUniqName("Окно1.Надпись1").Props.Text = "0"
-        CurentEvent.Zavershit()
+        CurrentEvent.Zavershit()
     End Sub
     Sub Окно10Рисунок30_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Окно10Рисунок30.Click
         If RunProj.isINITIALIZATED = True Then Exit Sub
-        Dim CurentEvent As PropertysSobyt = New PropertysSobyt(Окно10Рисунок30.MyObj, e, Nothing, "Клик")
+        Dim CurrentEvent As PropertysSobyt = New PropertysSobyt(Окно10Рисунок30.MyObj, e, Nothing, "Клик")
         RunProj.GetObjFromUniqName("_Полезные объекты._Показать сообщение").Props.Showmessage("Delorean Time Machine EmUlAtOr version3 by SampleAuthor", "ок", "информационное", "DeLorean Time Machine")
-        CurentEvent.Zavershit()
+        CurrentEvent.Zavershit()
     End Sub
 
     Sub Окно10Время_Текущее0_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Окно10Время_Текущее0.Tick
         If RunProj.isINITIALIZATED = True Then Exit Sub
-        Dim CurentEvent As PropertysSobyt = New PropertysSobyt(Окно10Время_Текущее0.MyObj, e, Nothing, "Тикнул")
+        Dim CurrentEvent As PropertysSobyt = New PropertysSobyt(Окно10Время_Текущее0.MyObj, e, Nothing, "Тикнул")
 
         ' The match ignores case. It repeats on every tick while the image stays wormhole.png, so
         ' the sound and stopwatch start again each tick.
@@ -92,12 +92,12 @@ Partial Module CodeAlg
             RunProj.GetObjFromUniqName("Окно1.Рисунок6").Props.Enabled = "Да"
             RunProj.GetObjFromUniqName("Окно1.Рисунок6").Props.Visible = "Да"
         End If
-        CurentEvent.Zavershit()
+        CurrentEvent.Zavershit()
     End Sub
 
     Sub Окно10Текст10_Textchanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Окно10Текст10.TextChanged
         If RunProj.isINITIALIZATED = True Then Exit Sub
-        Dim CurentEvent As PropertysSobyt = New PropertysSobyt(Окно10Текст10.MyObj, e, Nothing, "Изменение текста")
+        Dim CurrentEvent As PropertysSobyt = New PropertysSobyt(Окно10Текст10.MyObj, e, Nothing, "Изменение текста")
 
         ' The match is on exactly 5 characters. Typing "12345" gives "9999", while pasting 6 or
         ' more characters at once does not match.
@@ -105,17 +105,17 @@ Partial Module CodeAlg
             RunProj.GetObjFromUniqName("Окно1.Текст1").Props.Text = "9999"
         End If
 
-        CurentEvent.Zavershit()
+        CurrentEvent.Zavershit()
     End Sub
     Sub Окно10Текст20_Textchanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Окно10Текст20.TextChanged
         If RunProj.isINITIALIZATED = True Then Exit Sub
-        Dim CurentEvent As PropertysSobyt = New PropertysSobyt(Окно10Текст20.MyObj, e, Nothing, "Изменение текста")
+        Dim CurrentEvent As PropertysSobyt = New PropertysSobyt(Окно10Текст20.MyObj, e, Nothing, "Изменение текста")
 
         ' The match is on exactly 3 characters, e.g. "123" becomes "12".
         If returnBoolean(UCase(RunProj.GetObjFromUniqName("Окно1.Текст2").Props.Charslength) = UCase(3)) Then
             RunProj.GetObjFromUniqName("Окно1.Текст2").Props.Text = "12"
         End If
 
-        CurentEvent.Zavershit()
+        CurrentEvent.Zavershit()
     End Sub
 End Module
