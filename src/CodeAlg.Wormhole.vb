@@ -78,7 +78,6 @@ Partial Module CodeAlg
                 End If
                 If returnBoolean(UCase(RunProj.GetObjFromUniqName("Окно1.Текст1").Props.Text) = UCase(1985)) Then
                     RunProj.GetObjFromUniqName("Окно1.Панель 1").Props.Backgroundimage = "System\1985.png"
-                    RunProj.GetObjFromUniqName("Окно1.Панель 1").Props.Backgroundimage = "System\1985.png"
                 End If
                 If returnBoolean(UCase(RunProj.GetObjFromUniqName("Окно1.Текст1").Props.Text) = UCase(2012)) Then
                     RunProj.GetObjFromUniqName("Окно1.Панель 1").Props.Backgroundimage = "System\2015.png"
